@@ -51,6 +51,8 @@ Public Class HeadForm
         vGlobals.vLagID = objParameters.strOrionLagNr
 
         TextBoxMLLederPath.Text = objParameters.strOrionPath
+        TextBoxDataPath.Text = objParameters.strDataPath
+        TextBoxStartlistPath.Text = objParameters.strStartlistPath
         TextBoxLocation.Text = objParameters.strLocation
         TextBoxURL.Text = objParameters.strURL
 
@@ -123,6 +125,9 @@ Public Class HeadForm
     Sub Restart_t()
 
         GetIniParams()
+        vGlobals.TextBoxURL = TextBoxURL.Text
+        vGlobals.TextBoxLocation = TextBoxLocation.Text
+        vGlobals.TextBoxMLLederPath = TextBoxMLLederPath.Text
 
         tPing.Abort()
         tPing = New Thread(New ThreadStart(AddressOf Ping_Process))
@@ -214,7 +219,7 @@ Public Class HeadForm
 
             Try
                 Dim f1 As New FileInfo(Me.TextBoxStartlistPath.Text & "shooters.csv")
-                Dim f2 As New FileInfo(TextBoxMLLederPath.Text)
+                Dim f2 As New FileInfo(TextBoxMLLederPath.Text & "orion.ini")
 
                 If f2.Exists Then
                     vSendRequest.Set_request("action=PINGKTS&location=" & TextBoxLocation.Text & "&start_list=" & start_list_id.ToString & "&version=" & Application.ProductVersion)
@@ -292,6 +297,7 @@ Public Class HeadForm
                                 End If
                             Next
                         End If
+                        CheckOldEventsToolStripMenuItem.Enabled = has_old_events()
 
                     End If
                 Else

@@ -54,7 +54,7 @@ Public Class IniForm
         OpenFolder.ShowNewFolderButton = False
         result = OpenFolder.ShowDialog()
         If result = DialogResult.OK Then
-            TextBoxDataPath.Text = OpenFolder.SelectedPath
+            TextBoxDataPath.Text = OpenFolder.SelectedPath & IO.Path.DirectorySeparatorChar
         End If
     End Sub
 
