@@ -52,6 +52,22 @@ Module TestPlaces
         MainWindow.GetIniParams()
     End Function
 
+    ' Answers each message box that opens during the action; gives how many there were.
+    Function Answer(objResult As DialogResult, objAction As Action) As Integer
+        Dim nBoxes As Integer = 0
+        Dim objTimer As New Windows.Forms.Timer With {.Interval = 300}
+        AddHandler objTimer.Tick, Sub()
+                                      For Each objBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Assembly Is GetType(Form).Assembly).ToList
+                                          objBox.DialogResult = objResult
+                                          nBoxes += 1
+                                      Next
+                                  End Sub
+        objTimer.Start()
+        objAction()
+        objTimer.Stop()
+        Return nBoxes
+    End Function
+
     ' HeadForm's two loops are foreground threads.
     Sub EndLoops(objForm As HeadForm)
         objForm.tPing.Abort()

@@ -17,7 +17,9 @@ Module Rawa_conv
         End If
 
         Dim vIni As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
-        For Each strLine As String In File.ReadAllLines(AppDomain.CurrentDomain.BaseDirectory & "SkytteOnline.ini")
+        ' Started as "folder\Rawa_conv.exe", the folder is found only with the backslash taken as a separator.
+        Dim strFolder As String = Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location.Replace("\"c, Path.DirectorySeparatorChar))
+        For Each strLine As String In File.ReadAllLines(Path.Combine(strFolder, "SkytteOnline.ini"))
             If strLine.Contains("=") Then vIni(strLine.Split("="c)(0).Trim) = strLine.Substring(strLine.IndexOf("=") + 1).Trim
         Next
 
