@@ -1,7 +1,7 @@
 Public Class ServerConnectionTests
 
     Private Sub Queue(nPort As Integer, strType As String, strName As String, arrContent() As Byte)
-        Dim strSource As String = Path.GetTempFileName()
+        Dim strSource As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "run", strName)
         File.WriteAllBytes(strSource, arrContent)
         Dim sr As New SendRequest("action=QUEUE_FILE&location=" & strLocation & "&filetype=" & strType & "&filepath=&filename=" & strName & "&source=" & strSource)
         sr.doRequest("http://127.0.0.1:" & nPort & "/")
@@ -77,7 +77,7 @@ Public Class ServerConnectionTests
     Public Sub FileToSend_starts_again_from_row_0_after_a_failed_post()
         Dim nPort As Integer
         Dim objServer As SkytteOnlineServer.Server = StartServer(0, nPort)
-        Dim strFile As String = Path.GetTempFileName()
+        Dim strFile As String = NewOrionFolder(nPort) & "F.csv"
         File.WriteAllLines(strFile, {"a", "b"})
         Dim objUpload As New FileToSend(strFile, "SHOT_DATA")
         Assert.True(objUpload.FileChanged())

@@ -20,7 +20,7 @@ Module TestPlaces
     End Function
 
     Function NewOrionFolder(nPort As Integer) As String
-        Dim strFolder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
+        Dim strFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "run", Guid.NewGuid.ToString("N")) & Path.DirectorySeparatorChar
         Dim strStub As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "orion")
         For Each strFile As String In Directory.GetFiles(strStub, "*", SearchOption.AllDirectories)
             Dim strCopy As String = strFolder & strFile.Substring(strStub.Length + 1)
