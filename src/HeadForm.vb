@@ -21,6 +21,7 @@ Public Class HeadForm
     
     Private Sub HeadForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Try
+            NotifyIcon1.Visible = False
             tPing.Abort()
             t.Abort()
         Catch
