@@ -66,7 +66,7 @@ Public Class ServerConnectionTests
         Assert.Contains("Event E7, SHOT_DATA, date " & File.GetLastWriteTime(strData & "E7.csv").ToString("yyyy-MM-dd HH:mm:ss") & ", 1500 rows", ServerHolds(nPort))
 
         objServer.Stop()
-        Dim objCheck As New CheckOldEvents(strData, strLocation, "http://127.0.0.1:" & nPort & "/", Now.AddDays(-1), "")
+        Dim objCheck As New CheckOldEvents(strData, strLocation, "http://127.0.0.1:" & nPort & "/", Now.AddMonths(-1), "")
         objCheck.get_files()
         Assert.Equal(4, objCheck.FileList.Count)
         Assert.All(objCheck.FileList, Sub(f) Assert.StartsWith("Error (server connection): ", f.FileName))

@@ -25,7 +25,7 @@ Module TestPlaces
         For Each strFile As String In Directory.GetFiles(strStub, "*", SearchOption.AllDirectories)
             Dim strCopy As String = strFolder & strFile.Substring(strStub.Length + 1)
             Directory.CreateDirectory(Path.GetDirectoryName(strCopy))
-            File.Copy(strFile, strCopy)
+            File.WriteAllBytes(strCopy, File.ReadAllBytes(strFile))
         Next
         File.WriteAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SkytteOnline.ini"), {"[INI]", "OrionINI=" & strFolder,
             "Path_datafiles=" & strFolder & "data" & Path.DirectorySeparatorChar, "Path_startlist=" & strFolder, "Location=" & strLocation,
