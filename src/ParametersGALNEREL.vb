@@ -5,7 +5,7 @@ Imports System.IO
 ''' active competition and relay, read from its orion.ini.
 ''' </summary>
 Public Class ParametersGALNEREL
-    Public strIniFile As String
+    Private strIniFile As String
     Public strOrionPath, strDataPath, strStartlistPath, strLocation, strURL As String
     Public strOffline, strTraceLevel, strEventPerRelay, strEventPerDay As String
     Public strOrionStevneID, strOrionLagNr As String

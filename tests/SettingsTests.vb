@@ -3,10 +3,11 @@ Public Class SettingsTests
     <Fact>
     Public Sub Set_value_is_read_back_and_missing_keys_give_their_defaults()
         Dim strOrion As String = NewOrionFolder(1)
+        Dim strIniFile As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SkytteOnline.ini")
         Dim objParameters As New ParametersGALNEREL("SkytteOnline.ini")
         objParameters.set_ini_value("INI", "Upload_URL", "http://127.0.0.1:2/")
         objParameters.set_ini_value("NEW", "Key", "1")
-        File.WriteAllLines(objParameters.strIniFile, File.ReadAllLines(objParameters.strIniFile).Where(Function(l) Not l.StartsWith("TraceLevel")))
+        File.WriteAllLines(strIniFile, File.ReadAllLines(strIniFile).Where(Function(l) Not l.StartsWith("TraceLevel")))
 
         Dim objRead As New ParametersGALNEREL("SkytteOnline.ini")
         objRead.get_ini_values()
@@ -16,7 +17,7 @@ Public Class SettingsTests
         Assert.Equal(strOrion, objRead.strOrionPath)
         Assert.Equal("(none)", objRead.strTraceLevel)
         Assert.Equal({"101", "1"}, {objRead.strOrionStevneID, objRead.strOrionLagNr})
-        Assert.Contains("[NEW]" & Environment.NewLine & "Key=1", File.ReadAllText(objRead.strIniFile))
+        Assert.Contains("[NEW]" & Environment.NewLine & "Key=1", File.ReadAllText(strIniFile))
 
         File.Delete(strOrion & "orion.ini")
         objRead.get_orion_ini()
