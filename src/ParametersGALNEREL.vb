@@ -16,27 +16,28 @@ Public Class ParametersGALNEREL
 
     ' A missing key reads "(none)".
     Public Sub get_ini_values()
-        strOrionPath = get_ini_value(strIniFile, "INI", "OrionINI", "(none)")
-        strDataPath = get_ini_value(strIniFile, "INI", "Path_datafiles", "(none)")
-        strStartlistPath = get_ini_value(strIniFile, "INI", "Path_startlist", "(none)")
-        strLocation = get_ini_value(strIniFile, "INI", "Location", "(none)")
-        strURL = get_ini_value(strIniFile, "INI", "Upload_URL", "(none)")
-        strOffline = get_ini_value(strIniFile, "INI", "Offline", "(none)")
-        strTraceLevel = get_ini_value(strIniFile, "INI", "TraceLevel", "(none)")
-        strEventPerRelay = get_ini_value(strIniFile, "INI", "EventPerRelay", "(none)")
-        strEventPerDay = get_ini_value(strIniFile, "INI", "EventPerDay", "(none)")
+        Dim arrLines As List(Of String) = read_lines(strIniFile)
+        strOrionPath = get_ini_value(arrLines, "INI", "OrionINI", "(none)")
+        strDataPath = get_ini_value(arrLines, "INI", "Path_datafiles", "(none)")
+        strStartlistPath = get_ini_value(arrLines, "INI", "Path_startlist", "(none)")
+        strLocation = get_ini_value(arrLines, "INI", "Location", "(none)")
+        strURL = get_ini_value(arrLines, "INI", "Upload_URL", "(none)")
+        strOffline = get_ini_value(arrLines, "INI", "Offline", "(none)")
+        strTraceLevel = get_ini_value(arrLines, "INI", "TraceLevel", "(none)")
+        strEventPerRelay = get_ini_value(arrLines, "INI", "EventPerRelay", "(none)")
+        strEventPerDay = get_ini_value(arrLines, "INI", "EventPerDay", "(none)")
     End Sub
 
     ' orion.ini lies in the folder strOrionPath, which ends with a path separator. A missing file
     ' or key gives "0", not set.
     Public Sub get_orion_ini()
-        strOrionStevneID = get_ini_value(strOrionPath & "orion.ini", "Orion", "StevneID", "0")
-        strOrionLagNr = get_ini_value(strOrionPath & "orion.ini", "Orion", "LagNr", "0")
+        Dim arrLines As List(Of String) = read_lines(strOrionPath & "orion.ini")
+        strOrionStevneID = get_ini_value(arrLines, "Orion", "StevneID", "0")
+        strOrionLagNr = get_ini_value(arrLines, "Orion", "LagNr", "0")
     End Sub
 
-    Private Function get_ini_value(strFile As String, strSection As String, strKey As String, strDefault As String) As String
+    Private Function get_ini_value(arrLines As List(Of String), strSection As String, strKey As String, strDefault As String) As String
         Dim iInsert As Integer
-        Dim arrLines As List(Of String) = read_lines(strFile)
         Dim iKey As Integer = find_key(arrLines, strSection, strKey, iInsert)
         If iKey < 0 Then Return strDefault
         Return arrLines(iKey).Substring(arrLines(iKey).IndexOf("=") + 1).Trim
