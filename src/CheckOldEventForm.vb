@@ -25,8 +25,8 @@ Public Class CheckOldEventForm
         check_files()
         If ListViewFiles.Items.Count = 0 Then
             TextBoxStatus.Text = "No files to upload!"
-            ' check_files always re-enables Button1, so it is disabled again here when nothing is
-            ' listed.
+            ' check_files re-enables Button1 after a check, so it is disabled again here when
+            ' nothing is listed.
             Button1.Enabled = False
         Else
             TextBoxStatus.Text = " "
@@ -34,8 +34,11 @@ Public Class CheckOldEventForm
     End Sub
     Private Sub check_files()
 
-        ' CDate throws if the text does not parse as a date, so the default written on load must
-        ' stay in a parseable form.
+        ' The date box can be edited: a text that CDate can't read is refused.
+        If Not IsDate(TextBoxCheckFromDate.Text) Then
+            MsgBox("Wrong date: " & TextBoxCheckFromDate.Text)
+            Return
+        End If
         Dim checkoldevents As CheckOldEvents = New CheckOldEvents(HeadForm.TextBoxDataPath.Text, HeadForm.TextBoxLocation.Text, HeadForm.TextBoxURL.Text, CDate(TextBoxCheckFromDate.Text), HeadForm.TextBoxDatafile.Text)
         Button1.Enabled = False
         Button2.Enabled = False

@@ -35,8 +35,11 @@ Public Class CheckOldEvents
             For Each infoReader In allFiles
                 ProcessFile(infoReader)
             Next
-        Catch
-
+        Catch ex As Exception
+            ' Listed as an error entry, like a failed server request.
+            Dim objFile As New objFile
+            objFile.FileName = "Error (" & ex.Message & "): " & strFolder
+            FileList.Add(objFile)
         End Try
     End Sub
     Private Function SortByLastWriteTime(ByVal x As FileInfo, ByVal y As FileInfo) As Integer

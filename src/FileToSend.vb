@@ -60,7 +60,7 @@ Public Class FileToSend
         strPost = strPostHead
         For i = nStartRow To UBound(arrFileRows, 1) - 1
             PostCount += 1
-            strPost = strPost & "&row=" & arrFileRows(i)
+            strPost = strPost & "&row=" & System.Web.HttpUtility.UrlEncode(arrFileRows(i), System.Text.Encoding.Default)
             ' Batches follow the absolute row index, e.g. with 1000 rows per POST and nStartRow
             ' 1500, the first POST holds rows 1500 to 1999.
             If (i + 1) Mod nRowsToPOST = 0 Then

@@ -58,10 +58,10 @@ Public Class GALNEREL
         Dim strPost As String
         Dim nNewRows As Integer = 0
         If vGlobals.Offline = "1" Or vRows_arr Is Nothing Then Return
-        strPost = "action=SHOTS&location=" & vGlobals.TextBoxLocation & "&id=" & vGlobals.vCompID & "&lid=" & vGlobals.vLagID & "&name=" & vGlobals.vCompName & "&date=" & vGlobals.vCompDate & "&eventperrelay=" & vGlobals.vEventPerRelay & "&eventperday=" & vGlobals.vEventPerDay & "&maxshot=" & vGlobals.vMaxShot
+        strPost = "action=SHOTS&location=" & vGlobals.TextBoxLocation & "&id=" & vGlobals.vCompID & "&lid=" & vGlobals.vLagID & "&name=" & System.Web.HttpUtility.UrlEncode(vGlobals.vCompName, System.Text.Encoding.Default) & "&date=" & vGlobals.vCompDate & "&eventperrelay=" & vGlobals.vEventPerRelay & "&eventperday=" & vGlobals.vEventPerDay & "&maxshot=" & vGlobals.vMaxShot
         For Each strRow As String In vRows_arr
             If vSent_arr Is Nothing OrElse Array.IndexOf(vSent_arr, strRow) < 0 Then
-                strPost = strPost & "&row=" & strRow
+                strPost = strPost & "&row=" & System.Web.HttpUtility.UrlEncode(strRow, System.Text.Encoding.Default)
                 nNewRows += 1
             End If
         Next

@@ -76,7 +76,7 @@ Public Class HeadForm
             myValue = InputBox(myMessage, myTitle, myDefault) 'includes cancel button
             If myValue Is "" Then myValue = myDefault
         End If
-        objParameters.set_ini_value("INI", "Location", myValue.ToString)
+        If myValue.ToString.Length = 32 Then objParameters.set_ini_value("INI", "Location", myValue.ToString) ' A wrong GUID is asked for again at the next start
         TextBoxLocation.Text = myValue.ToString
 
     End Sub
@@ -114,6 +114,7 @@ Public Class HeadForm
         vGlobals.Offline = objParameters.strOffline
         vGlobals.Tracelevel = CInt(objParameters.strTraceLevel)
 
+        CreateHandle() ' The loops set the window's controls through Invoke, which needs the handle
         tPing = New Thread(New ThreadStart(AddressOf Ping_Process))
         tPing.Start()
         t = New Thread(New ThreadStart(AddressOf BackgroundProcess))
@@ -154,7 +155,7 @@ Public Class HeadForm
                 vGALNEREL.vSent_arr = Nothing
                 vGlobals.vLoopCounter = 0
                 vGlobals.vMaxShot = "0" 'Start from beginning
-                CheckBox1.Checked = False
+                Me.Invoke(New MethodInvoker(Sub() CheckBox1.Checked = False))
             End If
             objParameters.get_ini_values()
             objParameters.get_orion_ini()
@@ -169,29 +170,36 @@ Public Class HeadForm
             vGlobals.vEventPerRelay = objParameters.strEventPerRelay
             vGlobals.vEventPerDay = objParameters.strEventPerDay
 
-            TextBoxComp.Text = vGlobals.vCompID
-            TextBoxActive_id.Text = vGlobals.vLagID
+            ' The window's controls are set on the window's own thread.
+            Me.Invoke(New MethodInvoker(Sub()
+                TextBoxComp.Text = vGlobals.vCompID
+                TextBoxActive_id.Text = vGlobals.vLagID
 
-            If objParameters.strEventPerRelay = "1" Then
-                CheckEventPerRelay.Checked = True
-            End If
-            If objParameters.strEventPerDay = "1" Then
-                CheckEventPerDay.Checked = True
-            End If
+                If objParameters.strEventPerRelay = "1" Then
+                    CheckEventPerRelay.Checked = True
+                End If
+                If objParameters.strEventPerDay = "1" Then
+                    CheckEventPerDay.Checked = True
+                End If
+            End Sub))
 
             vGALNEREL.GetOrionData(vGlobals)
-            TextBoxResponse.Text = Now() & ":" & vGALNEREL.vTime & " : " & vGALNEREL.vtxtStdout
-            TextBoxCompName.Text = vGlobals.vCompName
-            TextBoxCompDate.Text = vGlobals.vCompDate
+            Me.Invoke(New MethodInvoker(Sub()
+                TextBoxResponse.Text = Now() & ":" & vGALNEREL.vTime & " : " & vGALNEREL.vtxtStdout
+                TextBoxCompName.Text = vGlobals.vCompName
+                TextBoxCompDate.Text = vGlobals.vCompDate
+            End Sub))
 
             vGALNEREL.send_param_list(vGlobals)
-            TextBoxNow.Text = Now.ToString
+            Me.Invoke(New MethodInvoker(Sub()
+                TextBoxNow.Text = Now.ToString
 
-            TextBoxStatusDescription.Text = vGlobals.TextBoxStatusDescription
-            TextBox2.Text = vGlobals.v2
-            TextBox3.Text = vGlobals.v3
-            TextBox4.Text = vGlobals.v4
-            TextBox5.Text = vGlobals.v5
+                TextBoxStatusDescription.Text = vGlobals.TextBoxStatusDescription
+                TextBox2.Text = vGlobals.v2
+                TextBox3.Text = vGlobals.v3
+                TextBox4.Text = vGlobals.v4
+                TextBox5.Text = vGlobals.v5
+            End Sub))
 
             vGlobals.vLoopCounter += 1 'If this loop should be 0 in a restartpoint
             If vGlobals.vLoopCounter >= 30 Then
@@ -229,8 +237,10 @@ Public Class HeadForm
                         objPingResponse = objXMLSer.Deserialize(New StringReader(vSendRequest.GetResponse))
 
                         strMsg = objPingResponse.PingTime
-                        Me.TextBoxPingTime.Text = strMsg
-                        Me.TextBoxPingTime.Text = Now.ToString
+                        Me.Invoke(New MethodInvoker(Sub()
+                            Me.TextBoxPingTime.Text = strMsg
+                            Me.TextBoxPingTime.Text = Now.ToString
+                        End Sub))
                         vGlobals.StartNrList = objPingResponse.StartNrList
                         vGlobals.Comp0Edit = objPingResponse.Comp0Edit
 
@@ -240,27 +250,32 @@ Public Class HeadForm
 
                             For i = 0 To objPingResponse.FileList.Count - 1
                                 f = objPingResponse.FileList.Item(i)
+                                Dim strFolder As String = If(f.filetype = "B", System.AppDomain.CurrentDomain.BaseDirectory + "\", vGlobals.TextBoxMLLederPath)
+                                If f.filetype <> "C" AndAlso Not is_in_folder(strFolder, strFolder + f.filepath + f.filename) Then Continue For ' Type C is written at its own path
                                 If f.filetype = "A" Then
-                                    Dim fsDefault As System.IO.FileStream = New System.IO.FileStream(vGlobals.TextBoxMLLederPath + f.filepath + f.filename, IO.FileMode.Create, IO.FileAccess.ReadWrite)
-                                    Dim swDefault As New System.IO.StreamWriter(fsDefault, System.Text.Encoding.Default)
-                                    strContents = f.filecontent.Replace("{lf}", New String(Environment.NewLine.ToCharArray()))
-                                    swDefault.Write(strContents)
-                                    swDefault.Close()
-                                    fsDefault.Close()
+                                    Using fsDefault As System.IO.FileStream = New System.IO.FileStream(vGlobals.TextBoxMLLederPath + f.filepath + f.filename, IO.FileMode.Create, IO.FileAccess.ReadWrite)
+                                        Dim swDefault As New System.IO.StreamWriter(fsDefault, System.Text.Encoding.Default)
+                                        strContents = f.filecontent.Replace("{lf}", New String(Environment.NewLine.ToCharArray()))
+                                        swDefault.Write(strContents)
+                                        swDefault.Close()
+                                        fsDefault.Close()
+                                    End Using
                                 ElseIf f.filetype = "B" Then
-                                    Dim fsDefault As System.IO.FileStream = New System.IO.FileStream(System.AppDomain.CurrentDomain.BaseDirectory + "\" + f.filepath + f.filename, IO.FileMode.Create, IO.FileAccess.ReadWrite)
-                                    Dim swDefault As New System.IO.StreamWriter(fsDefault, System.Text.Encoding.Default)
-                                    strContents = f.filecontent.Replace("{lf}", New String(Environment.NewLine.ToCharArray()))
-                                    swDefault.Write(strContents)
-                                    swDefault.Close()
-                                    fsDefault.Close()
+                                    Using fsDefault As System.IO.FileStream = New System.IO.FileStream(System.AppDomain.CurrentDomain.BaseDirectory + "\" + f.filepath + f.filename, IO.FileMode.Create, IO.FileAccess.ReadWrite)
+                                        Dim swDefault As New System.IO.StreamWriter(fsDefault, System.Text.Encoding.Default)
+                                        strContents = f.filecontent.Replace("{lf}", New String(Environment.NewLine.ToCharArray()))
+                                        swDefault.Write(strContents)
+                                        swDefault.Close()
+                                        fsDefault.Close()
+                                    End Using
                                 ElseIf f.filetype = "C" Then
-                                    Dim fsDefault As System.IO.FileStream = New System.IO.FileStream(f.filepath + f.filename, IO.FileMode.Create, IO.FileAccess.ReadWrite)
-                                    Dim swDefault As New System.IO.StreamWriter(fsDefault, System.Text.Encoding.Default)
-                                    strContents = f.filecontent.Replace("{lf}", New String(Environment.NewLine.ToCharArray()))
-                                    swDefault.Write(strContents)
-                                    swDefault.Close()
-                                    fsDefault.Close()
+                                    Using fsDefault As System.IO.FileStream = New System.IO.FileStream(f.filepath + f.filename, IO.FileMode.Create, IO.FileAccess.ReadWrite)
+                                        Dim swDefault As New System.IO.StreamWriter(fsDefault, System.Text.Encoding.Default)
+                                        strContents = f.filecontent.Replace("{lf}", New String(Environment.NewLine.ToCharArray()))
+                                        swDefault.Write(strContents)
+                                        swDefault.Close()
+                                        fsDefault.Close()
+                                    End Using
                                 ElseIf f.filename = "Name.tmp" Then
                                     Dim strHex As String
                                     If vGlobals.Comp0Edit > 0 Then
@@ -298,11 +313,12 @@ Public Class HeadForm
                                 End If
                             Next
                         End If
-                        CheckOldEventsToolStripMenuItem.Enabled = has_old_events()
+                        Dim bOldEvents As Boolean = has_old_events()
+                        Me.Invoke(New MethodInvoker(Sub() CheckOldEventsToolStripMenuItem.Enabled = bOldEvents))
 
                     End If
                 Else
-                    Me.TextBoxPingTime.Text = "n/a"
+                    Me.Invoke(New MethodInvoker(Sub() Me.TextBoxPingTime.Text = "n/a"))
                 End If
           
             Catch ex As Exception
@@ -385,10 +401,18 @@ Public Class HeadForm
     End Function
 
     Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
-        If strAdminLink <> "" Then
-            System.Diagnostics.Process.Start(strAdminLink)
+        Dim objLink As Uri = Nothing
+        ' The link comes from the server: only a web address is opened.
+        If Uri.TryCreate(strAdminLink, UriKind.Absolute, objLink) AndAlso (objLink.Scheme = Uri.UriSchemeHttp Or objLink.Scheme = Uri.UriSchemeHttps) Then
+            System.Diagnostics.Process.Start(objLink.AbsoluteUri)
         End If
     End Sub
+
+    ' A path from the server stays inside the folder it is written to.
+    Private Function is_in_folder(strFolder As String, strFile As String) As Boolean
+        Dim chSep As Char = Path.DirectorySeparatorChar
+        Return Path.GetFullPath(strFile.Replace("\"c, chSep)).StartsWith(Path.GetFullPath(strFolder.Replace("\"c, chSep)).TrimEnd(chSep) & chSep)
+    End Function
 
     Private Sub set_log_box()
 
@@ -422,11 +446,18 @@ Public Class HeadForm
         myProcess.Start()
         Dim myStandardOutput As StreamReader = myProcess.StandardOutput
         Dim myStandardError As StreamReader = myProcess.StandardError
+        Dim myStandardErrorTask As Task(Of String) = myStandardError.ReadToEndAsync ' read beside the output, so that neither pipe fills up
         Dim myStandardOutputResult As String = myStandardOutput.ReadToEnd
-        Dim myStandardErrorResult As String = myStandardError.ReadToEnd
+        Dim myStandardErrorResult As String = myStandardErrorTask.Result
+        myProcess.WaitForExit()
+        Dim myExitCode As Integer = myProcess.ExitCode
         myStandardOutput.Close()
         myStandardError.Close()
         myProcess.Close()
+        If myExitCode <> 0 Or myStandardErrorResult <> "" Then
+            MsgBox(myStandardErrorResult & myStandardOutputResult, MsgBoxStyle.Critical, "Export failed! Relay: " & vGlobals.vLagID)
+            Return
+        End If
         MsgBox("Export file saved! Relay: " & vGlobals.vLagID)
     End Sub
 

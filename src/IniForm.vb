@@ -44,7 +44,7 @@ Public Class IniForm
         ' 1 is DialogResult.OK.
         If ReturnValue = 1 Then
             ' Keeps only the folder, e.g. "C:\Orion2\orion.ini" becomes "C:\Orion2\".
-            TextBoxIniFile.Text = Replace(OpenFD.FileName, "orion.ini", "")
+            TextBoxIniFile.Text = Replace(OpenFD.FileName, "orion.ini", "", , , CompareMethod.Text)
         End If
     End Sub
 

@@ -78,11 +78,14 @@ Public Class LiveUploadTests
         Dim objServer As SkytteOnlineServer.Server = StartServer(0, nPort)
         NewOrionFolder(nPort)
         Dim objForm As New HeadForm
+        Dim vThreads As New List(Of Integer)
+        AddHandler objForm.TextBox5.TextChanged, Sub() vThreads.Add(Thread.CurrentThread.ManagedThreadId)
         WaitFor(Function() objForm.TextBox5.Text = "18")
         Assert.Equal({"101", "Julskyttet", "2026-12-15", "1", "1", "3", "2", "18"}, {objForm.TextBoxComp.Text, objForm.TextBoxCompName.Text, objForm.TextBoxCompDate.Text,
                      objForm.TextBoxActive_id.Text, objForm.TextBox2.Text, objForm.TextBox3.Text, objForm.TextBox4.Text, objForm.TextBox5.Text})
         WaitFor(Function() objForm.vGlobals.vMaxShot = "18")
         Assert.Equal("OK", objForm.TextBoxStatusDescription.Text)
+        Assert.Equal({Thread.CurrentThread.ManagedThreadId}, vThreads.Distinct)
 
         objForm.CheckEventPerRelay.Checked = True
         EndLoops(objForm)
@@ -98,6 +101,12 @@ Public Class LiveUploadTests
         objForm.Show()
         Assert.Equal(1, Answer(DialogResult.OK, AddressOf objForm.Button1.PerformClick))
         Assert.Equal(18, File.ReadAllLines(strOrion & "data" & Path.DirectorySeparatorChar & "101_1.csv").Length)
+
+        ' The converter fails when the data folder is missing.
+        Directory.Delete(strOrion & "data", True)
+        Dim vTitles As New List(Of String)
+        Assert.Equal(1, Answer(DialogResult.OK, AddressOf objForm.Button1.PerformClick, vTitles))
+        Assert.Equal({"Export failed! Relay: 1"}, vTitles)
     End Sub
 
     <Fact>

@@ -1,9 +1,9 @@
 Public Class ServerConnectionTests
 
-    Private Sub Queue(nPort As Integer, strType As String, strName As String, arrContent() As Byte)
+    Private Sub Queue(nPort As Integer, strType As String, strName As String, arrContent() As Byte, Optional strPath As String = "")
         Dim strSource As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "run", strName)
         File.WriteAllBytes(strSource, arrContent)
-        Dim sr As New SendRequest("action=QUEUE_FILE&location=" & strLocation & "&filetype=" & strType & "&filepath=&filename=" & strName & "&source=" & strSource)
+        Dim sr As New SendRequest("action=QUEUE_FILE&location=" & strLocation & "&filetype=" & strType & "&filepath=" & strPath & "&filename=" & strName & "&source=" & strSource)
         sr.doRequest("http://127.0.0.1:" & nPort & "/")
     End Sub
 
@@ -15,8 +15,12 @@ Public Class ServerConnectionTests
         Queue(nPort, "A", "list.txt", Text.Encoding.ASCII.GetBytes("one" & vbLf & "two"))
         Queue(nPort, "X", "logo.bin", {0, 1, 254, 255})
         Queue(nPort, "X", "Name.tmp", {65, 66})
+        File.Delete(strOrion & "../../escape.txt")
+        Queue(nPort, "A", "escape.txt", {65}, "..\..\")
 
         Dim objForm As New HeadForm
+        Dim vThreads As New List(Of Integer)
+        AddHandler objForm.TextBoxPingTime.TextChanged, Sub() vThreads.Add(Thread.CurrentThread.ManagedThreadId)
         WaitFor(Function() objForm.CheckOldEventsToolStripMenuItem.Enabled)
         EndLoops(objForm)
         objServer.Stop()
@@ -29,6 +33,17 @@ Public Class ServerConnectionTests
         Assert.Equal(New Byte() {0, 1, 254, 255}, File.ReadAllBytes(strOrion & "logo.bin"))
         Assert.Equal(New Byte() {65, 66}, File.ReadAllBytes(strOrion & "Name.MLD"))
         Assert.False(File.Exists(strOrion & "Name.tmp"))
+        Assert.False(File.Exists(strOrion & "../../escape.txt"))
+        Assert.Equal({Thread.CurrentThread.ManagedThreadId}, vThreads.Distinct)
+
+        ' A link that is no web address is not started.
+        Dim strProgram As String = strOrion & "link.sh"
+        File.WriteAllText(strProgram, "#!/bin/sh" & vbLf & "touch " & strOrion & "started" & vbLf)
+        Process.Start("chmod", "+x " & strProgram).WaitForExit()
+        objForm.strAdminLink = strProgram
+        GetType(LinkLabel).GetMethod("OnLinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(objForm.LinkLabel1, {New LinkLabelLinkClickedEventArgs(objForm.LinkLabel1.Links(0))})
+        Thread.Sleep(1000)
+        Assert.False(File.Exists(strOrion & "started"))
     End Sub
 
     <Fact>
@@ -56,6 +71,9 @@ Public Class ServerConnectionTests
         MainWindow()
         Dim objForm As New CheckOldEventForm
         objForm.Show()
+        objForm.TextBoxCheckFromDate.Text = "16.12.x"
+        Assert.Equal(1, Answer(DialogResult.OK, AddressOf objForm.BtnCkeckFiles.PerformClick))
+        objForm.TextBoxCheckFromDate.Text = Now.AddMonths(-1).ToString("yyyy-MM-dd")
         objForm.BtnCkeckFiles.PerformClick()
         Assert.Equal({"E100.csv", "E100_stl.csv", "E7.csv", "E7_stl.csv"}, objForm.ListViewFiles.Items.Cast(Of ListViewItem).Select(Function(i) i.Text))
         Assert.True(objForm.ListViewFiles.Items.Cast(Of ListViewItem).All(Function(i) i.Checked))
@@ -78,7 +96,7 @@ Public Class ServerConnectionTests
         Dim nPort As Integer
         Dim objServer As SkytteOnlineServer.Server = StartServer(0, nPort)
         Dim strFile As String = NewOrionFolder(nPort) & "F.csv"
-        File.WriteAllLines(strFile, {"a", "b"})
+        File.WriteAllLines(strFile, {"a", "b & c=d+e"})
         Dim objUpload As New FileToSend(strFile, "SHOT_DATA")
         Assert.True(objUpload.FileChanged())
         Assert.False(objUpload.FileChanged())
@@ -86,6 +104,7 @@ Public Class ServerConnectionTests
         objUpload.PopulateFileArray()
         objUpload.PostArray("NEW", "http://127.0.0.1:" & nPort & "/")
         Assert.Equal("2", objUpload.nStartRow)
+        Assert.Contains("  b & c=d+e" & Environment.NewLine, ServerHolds(nPort))
 
         objServer.Stop()
         objUpload.PostArray("ALL", "http://127.0.0.1:" & nPort & "/")

@@ -52,13 +52,14 @@ Module TestPlaces
         MainWindow.GetIniParams()
     End Function
 
-    ' Answers each message box that opens during the action; gives how many there were.
-    Function Answer(objResult As DialogResult, objAction As Action) As Integer
+    ' Answers each message box that opens during the action; gives how many there were, and their titles.
+    Function Answer(objResult As DialogResult, objAction As Action, Optional vTitles As List(Of String) = Nothing) As Integer
         Dim nBoxes As Integer = 0
         Dim objTimer As New Windows.Forms.Timer With {.Interval = 300}
         AddHandler objTimer.Tick, Sub()
                                       For Each objBox As Form In Application.OpenForms.Cast(Of Form).Where(Function(f) f.GetType.Assembly Is GetType(Form).Assembly).ToList
                                           objBox.DialogResult = objResult
+                                          If vTitles IsNot Nothing Then vTitles.Add(objBox.Text)
                                           nBoxes += 1
                                       Next
                                   End Sub
