@@ -41,8 +41,7 @@ Public Class IniForm
             OpenFD.InitialDirectory = "c:\"
         End If
         ReturnValue = OpenFD.ShowDialog()
-        ' 1 is DialogResult.OK.
-        If ReturnValue = 1 Then
+        If ReturnValue = DialogResult.OK Then
             ' Keeps only the folder, e.g. "C:\Orion2\orion.ini" becomes "C:\Orion2\".
             TextBoxIniFile.Text = Replace(OpenFD.FileName, "orion.ini", "", , , CompareMethod.Text)
         End If
