@@ -45,7 +45,7 @@ Public Class FileToSend
         End Try
         ' The text after the final newline becomes an empty last element, so sending stops one
         ' before UBound.
-        arrFileRows = Split(sr, New String(System.Environment.NewLine.ToCharArray))
+        arrFileRows = Split(sr, System.Environment.NewLine)
         Debug.Print("Antal rader 1: " & UBound(arrFileRows, 1) - 1)
     End Sub
 

@@ -255,7 +255,7 @@ Public Class HeadForm
                                 If f.filetype = "A" Then
                                     Using fsDefault As System.IO.FileStream = New System.IO.FileStream(vGlobals.TextBoxMLLederPath + f.filepath + f.filename, IO.FileMode.Create, IO.FileAccess.ReadWrite)
                                         Dim swDefault As New System.IO.StreamWriter(fsDefault, System.Text.Encoding.Default)
-                                        strContents = f.filecontent.Replace("{lf}", New String(Environment.NewLine.ToCharArray()))
+                                        strContents = f.filecontent.Replace("{lf}", Environment.NewLine)
                                         swDefault.Write(strContents)
                                         swDefault.Close()
                                         fsDefault.Close()
@@ -263,7 +263,7 @@ Public Class HeadForm
                                 ElseIf f.filetype = "B" Then
                                     Using fsDefault As System.IO.FileStream = New System.IO.FileStream(System.AppDomain.CurrentDomain.BaseDirectory + "\" + f.filepath + f.filename, IO.FileMode.Create, IO.FileAccess.ReadWrite)
                                         Dim swDefault As New System.IO.StreamWriter(fsDefault, System.Text.Encoding.Default)
-                                        strContents = f.filecontent.Replace("{lf}", New String(Environment.NewLine.ToCharArray()))
+                                        strContents = f.filecontent.Replace("{lf}", Environment.NewLine)
                                         swDefault.Write(strContents)
                                         swDefault.Close()
                                         fsDefault.Close()
@@ -271,7 +271,7 @@ Public Class HeadForm
                                 ElseIf f.filetype = "C" Then
                                     Using fsDefault As System.IO.FileStream = New System.IO.FileStream(f.filepath + f.filename, IO.FileMode.Create, IO.FileAccess.ReadWrite)
                                         Dim swDefault As New System.IO.StreamWriter(fsDefault, System.Text.Encoding.Default)
-                                        strContents = f.filecontent.Replace("{lf}", New String(Environment.NewLine.ToCharArray()))
+                                        strContents = f.filecontent.Replace("{lf}", Environment.NewLine)
                                         swDefault.Write(strContents)
                                         swDefault.Close()
                                         fsDefault.Close()
@@ -322,10 +322,7 @@ Public Class HeadForm
                 End If
           
             Catch ex As Exception
-                Dim strErr As String
-
-                strErr = ex.ToString
-                Log.WriteLine("Err:" & strErr)
+                Log.WriteLine("Err:" & ex.ToString)
 
             End Try
 
