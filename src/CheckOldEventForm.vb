@@ -20,7 +20,7 @@ Public Class CheckOldEventForm
 
     End Sub
 
-    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles BtnCkeckFiles.Click
+    Private Sub BtnCkeckFiles_Click(sender As System.Object, e As System.EventArgs) Handles BtnCkeckFiles.Click
         TextBoxStatus.Text = "Checking files"
         check_files()
         If ListViewFiles.Items.Count = 0 Then
@@ -101,7 +101,7 @@ Public Class CheckOldEventForm
 
     End Sub
 
-    Private Sub Button2_Click_1(sender As System.Object, e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(sender As System.Object, e As System.EventArgs) Handles Button2.Click
         Me.Close()
     End Sub
 End Class
